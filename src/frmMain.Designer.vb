@@ -76,6 +76,7 @@ Partial Class frmMain
         Me.cmdLoadServiceINI = New System.Windows.Forms.Button()
         Me.cmdSaveServiceINI = New System.Windows.Forms.Button()
         Me.cmdHelp = New System.Windows.Forms.ToolStripButton()
+        Me.cmdB64 = New System.Windows.Forms.ToolStripButton()
         Me.StatusStrip1.SuspendLayout()
         Me.ToolStrip1.SuspendLayout()
         Me.GroupBoxUser.SuspendLayout()
@@ -182,7 +183,7 @@ Partial Class frmMain
         '
         'ToolStrip1
         '
-        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.cmdLoad, Me.cmdSave, Me.cmdHelp, Me.ToolStripButton1, Me.ToolStripSeparator1, Me.cmdUnInstall, Me.cmdInstall, Me.ToolStripSeparator2, Me.cmdStop, Me.cmdStart, Me.ToolStripSeparator3})
+        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.cmdLoad, Me.cmdSave, Me.cmdB64, Me.cmdHelp, Me.ToolStripButton1, Me.ToolStripSeparator1, Me.cmdUnInstall, Me.cmdInstall, Me.ToolStripSeparator2, Me.cmdStop, Me.cmdStart, Me.ToolStripSeparator3})
         Me.ToolStrip1.Location = New System.Drawing.Point(0, 0)
         Me.ToolStrip1.Name = "ToolStrip1"
         Me.ToolStrip1.Size = New System.Drawing.Size(515, 25)
@@ -511,6 +512,13 @@ Partial Class frmMain
         Me.cmdHelp.Size = New System.Drawing.Size(23, 22)
         Me.cmdHelp.ToolTipText = "Help"
         '
+        'cmdB64
+        '
+        Me.cmdB64.Name = "cmdB64"
+        Me.cmdB64.Size = New System.Drawing.Size(47, 22)
+        Me.cmdB64.Text = "Base64"
+        Me.cmdB64.ToolTipText = "Base64 tools"
+        '
         'frmMain
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
@@ -611,5 +619,6 @@ Partial Class frmMain
     Friend WithEvents cmdLoadServiceINI As System.Windows.Forms.Button
     Friend WithEvents cmdSaveServiceINI As System.Windows.Forms.Button
     Friend WithEvents cmdHelp As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cmdB64 As System.Windows.Forms.ToolStripButton
 
 End Class

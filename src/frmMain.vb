@@ -12,7 +12,7 @@ Public Class frmMain
     Dim msModuleName As String = "frmMain"
     ''' <summary>
     ''' Path of the per-service INI, "&lt;app folder&gt;\&lt;service name&gt;.ini". It stays empty
-    ''' until cmdLoad_Click, install or Load Service INI sets it, and WriteAllIniValuesForService
+    ''' until cmdLoad_Click, install, Load or Save Service INI sets it, and WriteAllIniValuesForService
     ''' writes wherever it points.
     ''' </summary>
     Private sPathOfMyServiceINI As String = ""
@@ -110,7 +110,7 @@ Public Class frmMain
         End Try
     End Function
 
-    Private Sub cmdB64_Click(sender As Object, e As System.EventArgs)
+    Private Sub cmdB64_Click(sender As Object, e As System.EventArgs) Handles cmdB64.Click
         '***************************************************************************
         'Routine Name   : cmdB64_Click
         'Abstract       :
@@ -551,7 +551,7 @@ Public Class frmMain
         Try
             ' The path is fixed once, from whatever name the box holds now, before ServiceName is
             ' read below. At startup the box is still empty. Later edits to the name don't move it
-            ' until Install or Load Service INI rebuilds it.
+            ' until Install, Load or Save Service INI rebuilds it.
             If sPathOfMyServiceINI.Trim = "" Then
                 'First, create the file structure.
                 sPathOfMyServiceINI = My.Application.Info.DirectoryPath & "\" & txtServiceName.Text & ".ini"
@@ -750,6 +750,7 @@ Public Class frmMain
 
     Private Sub cmdSaveServiceINI_Click(sender As System.Object, e As System.EventArgs) Handles cmdSaveServiceINI.Click
         'Save all variables to a service based on its name.
+        sPathOfMyServiceINI = My.Application.Info.DirectoryPath & "\" & txtServiceName.Text & ".ini"
         WriteAllIniValuesForService()
     End Sub
 

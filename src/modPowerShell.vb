@@ -14,7 +14,7 @@ Module modPowerShell
             sText = sText & vbCrLf
             sText = sText & "powershell Set-ExecutionPolicy RemoteSigned  | echo $shell.sendkeys(""Y"")" & vbCrLf
             Dim sFile As String = My.Application.Info.DirectoryPath & "\SetRight.bat"
-            If WriteTextToFile(sText, sFile) Then
+            If TextToFile(sText, sFile) Then
                 'Now execute the batch file
                 Shell(sFile, AppWinStyle.NormalFocus, True, -1)
             End If
@@ -129,7 +129,7 @@ Module modPowerShell
             sText &= vbCrLf
             AllowLogOnAsServiceText = sText
             Dim sFile As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & "_AllowLAS.ps1")
-            If WriteTextToFile(sText, sFile) Then
+            If TextToFile(sText, sFile) Then
                 ' Inside a PowerShell single-quoted literal a quote is escaped by doubling it,
                 ' e.g. a'b becomes 'a''b'.
                 Dim sArguments As String = modFile.DoubleQuoteMyPath(sFile) & " '" & Replace(sUserName, "'", "''") & "'"
