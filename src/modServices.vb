@@ -80,7 +80,7 @@ Module modServices
             Else
                 Dim sText As String = sAction & " of " & sServiceName & " failed: " & sOutput.Trim.Replace(vbCrLf, " ").Replace(vbLf, " ")
                 frm.SetStatus(sText, Color.LightPink)
-                WriteToErrorLog(msModuleName, "ServiceControl", sText, Erl)
+                WriteToErrorLog(msModuleName, "ServiceControl", sText)
             End If
 
         Catch ex As System.Exception

@@ -126,6 +126,9 @@ int WritePrivateProfileStringW(const char *app, const char *key, const char *str
     snprintf(line, sizeof line, "%s=%s", key, string);
     i = find_key(app, key, &last);
     if (i >= 0) {
+        /* The key keeps the name it has in the file. */
+        trim(lines[i], strchr(lines[i], '=') - lines[i], name);
+        snprintf(line, sizeof line, "%s=%s", name, string);
         free(lines[i]);
         lines[i] = strdup(line);
     } else if (line_count + 2 <= MAX_LINES) {
