@@ -137,9 +137,8 @@ Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' Settings load before Show, so the form appears filled in. Priority is then reset to Idle
-    ''' whatever the INI held. Status polling starts only after the load, so its first tick sees the
-    ''' loaded name.
+    ''' Settings load before Show, so the form appears filled in. Status polling starts only after
+    ''' the load, so its first tick sees the loaded name.
     ''' </summary>
     Private Sub frmMain_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         '***************************************************************************
@@ -162,9 +161,6 @@ Public Class frmMain
             Me.Text = My.Application.Info.AssemblyName & ", v." & My.Application.Info.Version.ToString
 
             Dim sPath As String = My.Application.Info.DirectoryPath & "\" & txtServiceName.Text & ".ini"
-
-            'Intialize.
-            cboPriority.Text = "Idle"
 
             ' Ticks every second (designer interval 1000).
             TimerForServices.Enabled = True

@@ -11,6 +11,7 @@ Public Class FormTests
         WriteIni("Settings", "ServiceName", "Worker_Service", gsIniFilePath)
         WriteIni("Settings", "Folder", sFolder, gsIniFilePath)
         WriteIni("Settings", "Description", "", gsIniFilePath)
+        WriteIni("Settings", "Priority", "AboveNormal", gsIniFilePath)
         WriteIni("Settings", "gsServiceControlDescription", "From the defaults", AppFile("Settings.ini"))
         Using f As New frmMain
             For Each oButton As ToolStripButton In {f.cmdLoad, f.cmdSave, f.cmdHelp, f.ToolStripButton1, f.cmdUnInstall, f.cmdInstall, f.cmdStop, f.cmdStart}
@@ -26,6 +27,7 @@ Public Class FormTests
             Assert.Equal("Worker_Service", f.txtServiceName.Text)
             Assert.Equal(sFolder, f.lblFolder.Text)
             Assert.Equal("From the defaults", f.txtDescription.Text)
+            Assert.Equal("AboveNormal", f.cboPriority.Text)
             Assert.True(bPolling)
         End Using
     End Sub
