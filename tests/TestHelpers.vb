@@ -26,12 +26,13 @@ Public MustInherit Class ProgramTest
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        'No service of a test stays behind.
+        'No service or file of a test stays behind.
         If Directory.Exists(sServices) Then
             For Each sService As String In Directory.GetDirectories(sServices)
                 Process.Start("sc.exe", "delete " & Path.GetFileName(sService)).WaitForExit()
             Next
         End If
+        Directory.Delete(sFolder, True)
     End Sub
 
     ''' <summary>Raises an event of a control as a user would, e.g. Raise(f.cmdSave, "OnClick").</summary>
