@@ -105,19 +105,23 @@ Public Class FormTests
         Dim sExe As String = Path.Combine(sFolder, "Worker.exe")
         File.WriteAllText(sExe, "")
         Using f As New frmMain
-            'Types the file's path into the file dialog once it is open, and clicks Open.
-            Dim oTimer As New Timer With {.Interval = 1000, .Enabled = True}
-            AddHandler oTimer.Tick, Sub()
-                                        oTimer.Enabled = False
-                                        Dim oDialog As Control() = AllControls(Application.OpenForms(0)).ToArray()
-                                        oDialog.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = sExe
-                                        oDialog.OfType(Of Button).First(Function(b) b.Text = "Open").PerformClick()
-                                    End Sub
+            AnswerFileDialog(sExe)
             Raise(f.cmdExeToLoad, "OnClick")
             Assert.Equal(sExe, f.txtEXEToLoad.Text)
             Assert.Equal("Worker_Service", f.txtServiceName.Text)
             Assert.Equal("Worker Service", f.txtDisplayNameOrTitle.Text)
         End Using
+    End Sub
+
+    ''' <summary>Types sFile into the next file dialog once it is open, and clicks Open or Save.</summary>
+    Private Shared Sub AnswerFileDialog(sFile As String)
+        Dim oTimer As New Timer With {.Interval = 1000, .Enabled = True}
+        AddHandler oTimer.Tick, Sub()
+                                    oTimer.Enabled = False
+                                    Dim oDialog As Control() = AllControls(Application.OpenForms(0)).ToArray()
+                                    oDialog.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = sFile
+                                    oDialog.OfType(Of Button).First(Function(b) b.Text = "Open" OrElse b.Text = "Save").PerformClick()
+                                End Sub
     End Sub
 
     Private Shared Iterator Function AllControls(oParent As Control) As IEnumerable(Of Control)
@@ -172,8 +176,13 @@ Public Class FormTests
             bData(i) = CByte(i Mod 256)
         Next
         File.WriteAllBytes(Path.Combine(sFolder, "in.bin"), bData)
-        Dim sBase64 As String = modProgram.BinaryFileToBase64(Path.Combine(sFolder, "in.bin"))
-        Assert.True(modProgram.Base64ToBinaryFile(sBase64, Path.Combine(sFolder, "out.bin")))
+        Using f As New frmMain
+            AnswerFileDialog(Path.Combine(sFolder, "in.bin"))
+            Raise(f.cmdBase64, "OnClick")
+            Assert.Equal(Convert.ToBase64String(bData), f.txtBase64.Text)
+            AnswerFileDialog(Path.Combine(sFolder, "out.bin"))
+            Raise(f.cmdBase64ToBinary, "OnClick")
+        End Using
         Assert.Equal(bData, File.ReadAllBytes(Path.Combine(sFolder, "out.bin")))
         'Text that is no Base64 writes nothing.
         Assert.False(modProgram.Base64ToBinaryFile("not base64!", Path.Combine(sFolder, "bad.bin")))
