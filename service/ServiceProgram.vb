@@ -1,5 +1,3 @@
-Imports System.ServiceProcess
-
 ''' <summary>
 ''' The service program: Install copies it as &lt;Folder&gt;\&lt;service name&gt;.exe and hands it the
 ''' service's INI as its argument (binPath). When the service starts it runs ExeToLoad with

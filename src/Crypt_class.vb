@@ -1,7 +1,3 @@
-Imports System.IO
-Imports System.Security.Cryptography
-Imports System.Text
-
 ''' <summary>
 ''' Symmetric encryption of short texts such as the service password. The AES key is the SHA-256
 ''' hash of the key given to New, and every call to EncryptData draws a new IV, so the same text

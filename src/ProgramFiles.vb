@@ -1,4 +1,3 @@
-Imports System.IO
 Partial Module modProgram
 
 #Region "File methods"

@@ -1,5 +1,3 @@
-Imports System.ServiceProcess
-
 ''' <summary>
 ''' Installs, uninstalls, starts and stops the service through sc.exe, and runs other programs for
 ''' the form.

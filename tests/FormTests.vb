@@ -1,5 +1,3 @@
-Imports System.ServiceProcess
-
 ''' <summary>
 ''' The jobs of the window, through its own controls and handlers.
 ''' </summary>
@@ -222,19 +220,6 @@ Public Class FormTests
             Raise(f.cmdLoad, "OnClick")
         End Using
         Assert.Contains("Routine: cmdLoad_Click", ErrorLog())
-    End Sub
-
-    <Fact>
-    Public Sub StatusTick_ShowsNotInstalledAndTheButtonsThatFit()
-        Using f As New frmMain
-            f.txtServiceName.Text = "No_Such_Service"
-            Raise(f.TimerForServices, "OnTick")
-            Assert.Equal("Not Installed", f.lblServiceStatus.Text)
-            Assert.True(f.cmdInstall.Enabled)
-            Assert.False(f.cmdUnInstall.Enabled)
-        End Using
-        Assert.Equal("Start Pending", modServices.ReturnServiceName(ServiceControllerStatus.StartPending))
-        Assert.Equal("Stopped", modServices.ReturnServiceName(ServiceControllerStatus.Stopped))
     End Sub
 
 End Class

@@ -112,6 +112,30 @@ Public Class ServiceTests
     End Sub
 
     <Fact>
+    Public Sub StatusTick_ShowsTheStateOfTheServiceAndTheButtonsThatFit()
+        Using f As frmMain = NewServiceForm("Status_Service", False)
+            Raise(f.cmdInstall, "OnClick")
+            Raise(f.TimerForServices, "OnTick")
+            Assert.Equal("Stopped", f.lblServiceStatus.Text)
+            Assert.Equal({False, True, False, True}, {f.cmdInstall.Enabled, f.cmdStart.Enabled, f.cmdStop.Enabled, f.cmdUnInstall.Enabled})
+
+            Raise(f.cmdStart, "OnClick")
+            Raise(f.TimerForServices, "OnTick")
+            Assert.Equal("Running", f.lblServiceStatus.Text)
+            Assert.Equal({False, False, True, True}, {f.cmdInstall.Enabled, f.cmdStart.Enabled, f.cmdStop.Enabled, f.cmdUnInstall.Enabled})
+
+            f.txtServiceName.Text = "No_Such_Service"
+            Raise(f.TimerForServices, "OnTick")
+            Assert.Equal("Not Installed", f.lblServiceStatus.Text)
+            Assert.True(f.cmdInstall.Enabled)
+            Assert.False(f.cmdUnInstall.Enabled)
+        End Using
+        Assert.Equal("Start Pending", modServices.ReturnServiceName(ServiceControllerStatus.StartPending))
+        Assert.Equal("Stopped", modServices.ReturnServiceName(ServiceControllerStatus.Stopped))
+        File.Delete(AppFile("Status_Service.ini"))
+    End Sub
+
+    <Fact>
     Public Sub CommandLine_InstallStart_RunsBothInOrderAndCloses()
         WriteIni("Settings", "ServiceName", "Line_Service", gsIniFilePath)
         WriteIni("Settings", "Folder", sFolder, gsIniFilePath)

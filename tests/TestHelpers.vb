@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 'The tests share the program's folder, its INI files and one window system: one at a time.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
