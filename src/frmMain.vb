@@ -259,10 +259,11 @@ Public Class frmMain
         '   Name            Type            Description
 
         '***************************************************************************
+        Dim service As System.ServiceProcess.ServiceController = Nothing
         Try
             ' A name that matches no service does not fail here. Reading Status throws instead,
             ' and the catch reports Not Installed.
-            Dim service As New System.ServiceProcess.ServiceController(txtServiceName.Text, My.Computer.Name)
+            service = New System.ServiceProcess.ServiceController(txtServiceName.Text, My.Computer.Name)
             ' Stopped and Running overwrite this text; other states such as StartPending keep it.
             lblServiceStatus.Text = modServices.ReturnServiceName(service.Status)
 
@@ -291,11 +292,16 @@ Public Class frmMain
             End Select
 
         Catch ex As Exception
-            ' Any failure lands here. Start and Stop keep their previous enabled state.
+            ' Any failure lands here, and there is no service to start or stop.
             lblServiceStatus.Text = "Not Installed"
             lblServiceStatus.BackColor = Color.LightPink
             cmdInstall.Enabled = True
+            cmdStart.Enabled = False
+            cmdStop.Enabled = False
             cmdUnInstall.Enabled = False
+        Finally
+            ' Each tick makes a new controller, so this one's service handle is closed here.
+            If service IsNot Nothing Then service.Dispose()
         End Try
 
     End Sub

@@ -61,7 +61,7 @@ Module modFile
     ''' sSelectedPath is ByRef: it is kept on cancel and replaced by the chosen folder on OK.
     ''' </summary>
     Public Function BrowseMyFolder(ByRef folderDlg As Windows.Forms.FolderBrowserDialog, ByRef sSelectedPath As String) As Boolean
-        BrowseMyFolder = True
+        BrowseMyFolder = False
         Try
             Dim sTempPathSelected As String = ""
             If sSelectedPath <> "" Then
@@ -82,6 +82,7 @@ Module modFile
             End With
             If folderDlg.ShowDialog() = DialogResult.OK Then
                 sSelectedPath = folderDlg.SelectedPath
+                BrowseMyFolder = True
             End If
         Catch ex As Exception
             WriteToErrorLog(msModuleName, "BrowseMyFolder", ex.Message, Erl())

@@ -12,7 +12,7 @@ Module modPowerShell
         Try
             Dim sText As String = ""
             sText = sText & vbCrLf
-            sText = sText & "powershell Set-ExecutionPolicy RemoteSigned  | echo $shell.sendkeys(""Y"")" & vbCrLf
+            sText = sText & "powershell -NoProfile -Command Set-ExecutionPolicy RemoteSigned -Force" & vbCrLf
             Dim sFile As String = My.Application.Info.DirectoryPath & "\SetRight.bat"
             If TextToFile(sText, sFile) Then
                 'Now execute the batch file
@@ -121,24 +121,27 @@ Module modPowerShell
             sText &= vbTab & "} finally {" & vbTab & vbCrLf
             sText &= vbTab & vbTab & "Pop-Location" & vbCrLf
             sText &= vbTab & "}" & vbCrLf
+            sText &= vbTab & "Remove-Item $tmp2" & vbCrLf
             sText &= "} else {" & vbCrLf
             sText &= vbTab & "Write-Host ""NO ACTIONS REQUIRED! Account already in """"Logon as a Service"""""" -ForegroundColor DarkCyan" & vbCrLf
             sText &= "}" & vbCrLf
+            sText &= "Remove-Item $tmp" & vbCrLf
             sText &= vbCrLf
             sText &= "Write-Host ""Done."" -ForegroundColor DarkCyan" & vbCrLf
             sText &= vbCrLf
             AllowLogOnAsServiceText = sText
             Dim sFile As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & "_AllowLAS.ps1")
             If TextToFile(sText, sFile) Then
-                ' Inside a PowerShell single-quoted literal a quote is escaped by doubling it,
-                ' e.g. a'b becomes 'a''b'.
-                Dim sArguments As String = modFile.DoubleQuoteMyPath(sFile) & " '" & Replace(sUserName, "'", "''") & "'"
+                ' -File runs the script, whatever the folder or the machine's execution policy, and
+                ' hands it the user as its one argument.
+                Dim sArguments As String = "-NoProfile -ExecutionPolicy Bypass -File " & modFile.DoubleQuoteMyPath(sFile) & " """ & sUserName & """"
                 Dim sPath As String = "C:\Windows\System32\WindowsPowerShell\v1.0\powershell.exe"
                 ' If powershell.exe is not at this fixed path, nothing runs and nothing is logged.
                 If File.Exists(sPath) Then
                     ' Blocks until the elevated PowerShell exits.
                     RunThisElevated(sPath, sArguments, False, False)
                 End If
+                File.Delete(sFile)
             End If
         Catch ex As Exception
             WriteToErrorLog(msModuleName, "LogOnAsServiceText", ex.Message, Erl())

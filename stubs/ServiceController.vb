@@ -21,6 +21,7 @@ Namespace System.ServiceProcess
     ''' One service on this machine, by name.
     ''' </summary>
     Public Class ServiceController
+        Inherits System.ComponentModel.Component
 
         Private msServiceName As String = ""
 
