@@ -45,7 +45,9 @@ Namespace System.ServiceProcess
                     Throw New InvalidOperationException("Service " & msServiceName & " was not found on computer '.'.")
                 End If
                 Try
-                    If Not Process.GetProcessById(CInt(File.ReadAllText(Path.Combine(sService, "lock")).Trim)).HasExited Then
+                    'The state in /proc; an ended process that is not yet reaped (Z) is not running.
+                    Dim sStat As String = File.ReadAllText("/proc/" & CInt(File.ReadAllText(Path.Combine(sService, "lock")).Trim) & "/stat")
+                    If sStat.Substring(sStat.LastIndexOf(")") + 2, 1) <> "Z" Then
                         Return ServiceControllerStatus.Running
                     End If
                 Catch ex As Exception
