@@ -20,9 +20,8 @@ Partial Module modProgram
         ' error log records why.
         Dim sEncrypted As String = ""
         Try
-            Dim oEncrypt1 As New Crypt_class(sEncryptionKey)
-            Dim sEncryptedString1 As String = oEncrypt1.EncryptData(sStringToEncrypt)
-            sEncrypted = sEncryptedString1
+            Dim oEncrypt As New Crypt_class(sEncryptionKey)
+            sEncrypted = oEncrypt.EncryptData(sStringToEncrypt)
 
         Catch ex As Exception
             WriteToErrorLog(msModuleName, sFunctionName, ex.Message, Erl)
@@ -40,16 +39,15 @@ Partial Module modProgram
         ' does.
         Dim sDecrypted As String = ""
         Try
-            Dim sString As String = sStringToDecrypt
-            Select Case sString
+            Select Case sStringToDecrypt
                 ' Empty input is returned as it is, without building a Crypt_class.
                 Case ""
-                    sDecrypted = sString
+                    sDecrypted = sStringToDecrypt
 
                 Case Else
-                    Dim oDecrypt1 As New Crypt_class(sEncryptionKey)
+                    Dim oDecrypt As New Crypt_class(sEncryptionKey)
 
-                    sDecrypted = oDecrypt1.DecryptData(sString)
+                    sDecrypted = oDecrypt.DecryptData(sStringToDecrypt)
             End Select
         Catch ex As Exception
             WriteToErrorLog(msModuleName, sFunctionName, ex.Message, Erl)
