@@ -160,8 +160,6 @@ Public Class frmMain
             'Set my title bar
             Me.Text = My.Application.Info.AssemblyName & ", v." & My.Application.Info.Version.ToString
 
-            Dim sPath As String = My.Application.Info.DirectoryPath & "\" & txtServiceName.Text & ".ini"
-
             ' Ticks every second (designer interval 1000).
             TimerForServices.Enabled = True
 
@@ -287,7 +285,6 @@ Public Class frmMain
                     cmdUnInstall.Enabled = True
                 ' Transitional states leave the buttons as the last tick set them.
                 Case Else
-                    lblServiceStatus.Text = lblServiceStatus.Text
                     lblServiceStatus.BackColor = Color.LightPink
             End Select
 

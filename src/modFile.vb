@@ -101,7 +101,6 @@ Module modFile
             If File.Exists(sFile) Then
                 IO.File.Delete(sFile)
             End If
-            Dim fileInfo As New FileInfo(sFile)
             objWriter = File.CreateText(sFile)
             objWriter.Write(sText & vbCrLf)
             objWriter.Flush()
