@@ -1,6 +1,6 @@
 Imports System.ServiceProcess
 Imports System.IO
-Imports InstallService.ModServices
+Imports InstallService.modServices
 
 ''' <summary>
 ''' Main window. It edits one service's settings and keeps them in the main INI (gsIniFilePath) and
@@ -629,14 +629,14 @@ Public Class frmMain
         Try
             OpenFileDialog1.InitialDirectory = My.Application.Info.DirectoryPath
             If modFile.BrowseMeAFile(OpenFileDialog1, txtEXEToLoad, "*.exe", "") Then
-                'Folder name.
-                Dim sFolderName As String = OpenFileDialog1.SafeFileName.Substring(0, InStrRev(OpenFileDialog1.SafeFileName, ".") - 1)
+                'The EXE's name without its extension.
+                Dim sExeName As String = OpenFileDialog1.SafeFileName.Substring(0, InStrRev(OpenFileDialog1.SafeFileName, ".") - 1)
                 ' For C:\Apps\Worker.exe, SafeFileName is "Worker.exe" with its last dot at 7, so
                 ' the base is "Worker". That gives service name "Worker_Service" and display name
                 ' "Worker Service". Because the last dot is used, "My.Tool.exe" gives "My.Tool". A
                 ' name with no dot gives a length of -1, throws, and is logged below.
-                txtServiceName.Text = sFolderName & "_Service"
-                txtDisplayNameOrTitle.Text = sFolderName & " Service"
+                txtServiceName.Text = sExeName & "_Service"
+                txtDisplayNameOrTitle.Text = sExeName & " Service"
                 ' Cuts at the last backslash. InStrRev gives 8 for C:\Apps\Worker.exe, leaving
                 ' C:\Apps, and install writes the service EXE into this folder.
                 lblFolder.Text = OpenFileDialog1.FileName.Substring(0, InStrRev(OpenFileDialog1.FileName, "\") - 1)

@@ -11,14 +11,14 @@ Module modErrorHandling
     ''' <summary>
     ''' WriteToErrorLog
     ''' </summary>
-    Public Function WriteToErrorLog(sModulemName As String, sRoutine As String, sText As String, Optional ERL As Long = 0) As Boolean
+    Public Function WriteToErrorLog(sModuleName As String, sRoutine As String, sText As String, Optional ERL As Long = 0) As Boolean
         ' Returns True only when the entry was fully written; any I/O error is swallowed and gives
         ' False, so logging never throws to the caller.
         WriteToErrorLog = False
         Try
             Dim sErrorString As String = ""
             sErrorString &= "Date/Time: " & Format(Now(), "yyyy-MM-dd HH:mm:ss") & vbCrLf
-            sErrorString &= "Module Name: " & sModulemName & vbCrLf
+            sErrorString &= "Module Name: " & sModuleName & vbCrLf
             sErrorString &= "Routine: " & sRoutine & vbCrLf
             sErrorString &= "Line Number: " & ERL & vbCrLf
             sErrorString &= "Message: " & sText & vbCrLf
